@@ -13,7 +13,7 @@ Public Class MainForm
     ''' The tree is cleared because it belongs to the previous connection.
     ''' </summary>
     Private Sub OrderTab()
-        For Each Abat As TabPage In TabConDB.TabPages
+        For Each Abat As TabPage In New ArrayList(TabConDB.TabPages)
             TabConDB.TabPages.Remove(Abat)
         Next
         trvTables.Nodes.Clear()
@@ -443,7 +443,7 @@ Public Class MainForm
 
     Private Sub mnRCloseOther_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnRCloseOther.Click
         If TabResult.TabPages.Count > 1 Then
-            For Each Abat As TabPage In TabResult.TabPages
+            For Each Abat As TabPage In New ArrayList(TabResult.TabPages)
                 If Not Abat.Name = TabResult.SelectedTab.Name Then
                     TabResult.TabPages.Remove(Abat)
                 End If

@@ -119,7 +119,7 @@ Public Class MainForm
                 Dim Base As New clsDatabase.OleDBase(ConnString)
                 For Each Tabla As String In Base.EnumerateTables
                     ndTable = trvTables.Nodes.Add(Tabla)
-                    For Each Column As String In Base.EnumerateFields(Tabla)
+                    For Each Column As String In Base.EnumerateFields(IIf(Tabla.Contains(" "), "[" & Tabla & "]", Tabla))
                         ndTableField = ndTable.Nodes.Add(Column)
                     Next
                 Next
@@ -128,7 +128,7 @@ Public Class MainForm
                 Dim Base As New clsDatabase.OleDBase(ConnString)
                 For Each Tabla As String In Base.EnumerateTables
                     ndTable = trvTables.Nodes.Add(Tabla)
-                    For Each Column As String In Base.EnumerateFields(Tabla)
+                    For Each Column As String In Base.EnumerateFields(IIf(Tabla.Contains(" "), "[" & Tabla & "]", Tabla))
                         ndTableField = ndTable.Nodes.Add(Column)
                     Next
                 Next
@@ -218,6 +218,8 @@ Public Class MainForm
             Dim ndTableField As Windows.Forms.TreeNode
             Dim strReturn As String
             ndTable = trvTables.SelectedNode
+            ' A table name with a space is bracketed, as cmdSelect does.
+            Dim strTable As String = IIf(ndTable.Text.Contains(" "), "[" & ndTable.Text & "]", ndTable.Text)
             For Each ndTableField In ndTable.Nodes
                 ' The field name is the text before " (". The > 0 test also rejects text that
                 ' starts with " (".
@@ -228,8 +230,8 @@ Public Class MainForm
                 End If
                 ' Each field is probed first, so only fields with at least one match get a result
                 ' tab.
-                If Test("Select * from " & ndTable.Text & " where " & strReturn & " like '%" & strFind & "%';") Then
-                    txtQuery.Text = "Select * from " & ndTable.Text & " where " & strReturn & " like '%" & strFind & "%';"
+                If Test("Select * from " & strTable & " where " & strReturn & " like '%" & strFind & "%';") Then
+                    txtQuery.Text = "Select * from " & strTable & " where " & strReturn & " like '%" & strFind & "%';"
                     Query()
                 End If
             Next

@@ -328,7 +328,7 @@ Public Class clsDatabase
                         End If
 
                         For intColum = 1 To intColumCount Step 1
-                            If Not IsDBNull(ds.Tables(0).Rows(intCount).Item(intColum).ToString) Then
+                            If Not IsDBNull(ds.Tables(0).Rows(intCount).Item(intColum)) Then
                                 strxString &= ds.Tables(0).Rows(intCount).Item(intColum).ToString & strxSepTabs
                             Else
                                 strxString &= " " & strxSepTabs

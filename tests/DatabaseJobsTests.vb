@@ -37,6 +37,23 @@ Public Class DatabaseJobsTests
     End Sub
 
     <Fact>
+    Sub ATableNameWithASpaceGetsItsFieldsAndCanBeQueriedAndSearched()
+        Dim Window As MainForm = Nothing
+        Assert.Empty(Answering(Sub() Window = Opened(NewDatabase("create table [Order Items] (Id integer, Item text); insert into [Order Items] values (1, 'Pen')"))))
+        Using Window
+            Dim Table As TreeNode = Window.trvTables.Nodes(0)
+            Assert.Equal({"Id (Int64)", "Item (String)"}, Texts(Table.Nodes))
+            Window.trvTables.SelectedNode = Table
+            Window.mnuSelect.PerformClick()
+            Window.btnExecuteQuery.PerformClick()
+            Assert.Equal("No. de Registros : 1", Window.Status.Text)
+            Answering(Sub() Window.mnuSearch.PerformClick(), "Pen")
+            Assert.Equal("Select * from [Order Items] where Item like '%Pen%';", Window.txtQuery.Text)
+            Assert.Equal(2, Window.TabResult.TabPages.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Sub CheckListsATableCreatedSinceOpening()
         Dim File = NewDatabase("create table Customers (Id integer)")
         Using Window = Opened(File)

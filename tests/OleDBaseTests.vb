@@ -39,10 +39,10 @@ Public Class OleDBaseTests
 
     <Fact>
     Sub ToTextBoxWritesAHeaderABlankLineAndTabbedRows()
-        Dim Base = Engine(NewDatabase("create table T (Name text, Qty integer); insert into T values ('x', 1); insert into T values (null, 2)"))
+        Dim Base = Engine(NewDatabase("create table T (Name text, Qty integer); insert into T values ('x', 1); insert into T values (null, null)"))
         Dim Box As New TextBox
         Assert.True(Base.ToTextBox(Box, "select * from T"))
-        Assert.Equal("Name" & vbTab & "Qty" & vbTab & vbCrLf & vbCrLf & "x" & vbTab & "1" & vbTab & vbCrLf & " " & vbTab & "2" & vbTab & vbCrLf, Box.Text)
+        Assert.Equal("Name" & vbTab & "Qty" & vbTab & vbCrLf & vbCrLf & "x" & vbTab & "1" & vbTab & vbCrLf & " " & vbTab & " " & vbTab & vbCrLf, Box.Text)
     End Sub
 
     <Fact>

@@ -114,6 +114,16 @@ Public Class MainForm
         Dim ndTable As Windows.Forms.TreeNode
         Dim ndTableField As Windows.Forms.TreeNode
         trvTables.Nodes.Clear()
+        ' A file that can't be opened (missing, or a wrong password) shows the engine's error and
+        ' leaves the tree empty and the title as it was.
+        Dim cn As New System.Data.OleDb.OleDbConnection(ConnString)
+        cn.Open()
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description)
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
+        cn.Close()
         Select Case ChooseDb
             Case Database.Access2003
                 Dim Base As New clsDatabase.OleDBase(ConnString)

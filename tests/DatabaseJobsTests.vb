@@ -27,12 +27,13 @@ Public Class DatabaseJobsTests
     End Sub
 
     <Fact>
-    Sub OpenAMissingFileShowsTheEngineErrorAndOnlyTheBlankEntry()
+    Sub OpenAMissingFileShowsTheEngineErrorAndLeavesTheTreeEmptyAndTheTitleAsItWas()
         Dim Window As MainForm = Nothing
         Dim Messages = Answering(Sub() Window = Opened(IO.Path.Combine(IO.Path.GetTempPath(), "missing.mdb")))
         Using Window
             Assert.NotEqual("", Assert.Single(Messages))
-            Assert.Equal({""}, Texts(Window.trvTables.Nodes))
+            Assert.Empty(Window.trvTables.Nodes)
+            Assert.Equal("Consultas em Banco de dados Access", Window.Text)
         End Using
     End Sub
 

@@ -49,8 +49,7 @@ Public Class MainForm
         With New OpenFileDialog
             .Title = "Access 2003 (*.mdb)"
             .Filter = "File Access  (*.mdb)|*.mdb"
-            .ShowDialog()
-            If .CheckFileExists Then
+            If .ShowDialog() = DialogResult.OK Then
                 txtFileAccess2003.Text = .FileName
             End If
         End With
@@ -61,8 +60,7 @@ Public Class MainForm
         With New OpenFileDialog
             .Title = "Access 2007 (*.accdb)"
             .Filter = "File Access  (*.accdb)|*.accdb"
-            .ShowDialog()
-            If .CheckFileExists Then
+            If .ShowDialog() = DialogResult.OK Then
                 txtFileAccess2007.Text = .FileName
             End If
         End With
@@ -449,7 +447,9 @@ Public Class MainForm
     Private Sub mnRClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnRClose.Click
         ' At least one result tab always remains.
         If TabResult.TabPages.Count > 1 Then
-            TabResult.TabPages.Remove(TabResult.SelectedTab)
+            Dim Abat As TabPage = TabResult.SelectedTab
+            TabResult.TabPages.Remove(Abat)
+            Abat.Dispose()
         End If
     End Sub
 
@@ -458,6 +458,7 @@ Public Class MainForm
             For Each Abat As TabPage In New ArrayList(TabResult.TabPages)
                 If Not Abat.Name = TabResult.SelectedTab.Name Then
                     TabResult.TabPages.Remove(Abat)
+                    Abat.Dispose()
                 End If
             Next
         End If

@@ -88,15 +88,21 @@ Public Class clsDatabase
             ' Create the connection object      
 
             Dim oConn As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(m_StrConnectionString)
-            ' Open and ExecuteReader sit outside the Try, so a bad connection string or query
-            ' throws to the caller instead of showing a message.
+            ' Open and ExecuteReader sit outside the Try that shows messages, so a bad connection
+            ' string or query throws to the caller instead; a bad query closes the connection first.
             oConn.Open()
             ' Create the command object
             Dim strSQL As String = strQuery
             Dim oCmd As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(strSQL, oConn)
 
             ' Create also the OleDbDataReader to store the results
-            Dim objDataReader As System.Data.OleDb.OleDbDataReader = oCmd.ExecuteReader()
+            Dim objDataReader As System.Data.OleDb.OleDbDataReader
+            Try
+                objDataReader = oCmd.ExecuteReader()
+            Catch
+                oConn.Close()
+                Throw
+            End Try
             Carregar_Valor = New Collection()
             Try
                 ' Check for the existence of rows
@@ -133,8 +139,8 @@ Public Class clsDatabase
         ByVal strQuery As String, _
         Optional ByVal strTable As String = "" _
         ) As Boolean
+            Dim cn As System.Data.OleDb.OleDbConnection = Nothing
             Try
-                Dim cn As System.Data.OleDb.OleDbConnection
                 Dim da As System.Data.OleDb.OleDbDataAdapter
                 Dim ds As System.Data.DataSet
 
@@ -164,6 +170,7 @@ Public Class clsDatabase
 
             Catch ex As Exception
                 MsgBox(ex.Message)
+                If cn IsNot Nothing Then cn.Close()
                 Return False
             End Try
         End Function
@@ -178,8 +185,8 @@ Public Class clsDatabase
             objListView.View = View.Details
             objListView.FullRowSelect = True
 
+            Dim cn As System.Data.OleDb.OleDbConnection = Nothing
             Try
-                Dim cn As System.Data.OleDb.OleDbConnection
                 Dim ds As System.Data.DataSet
                 Dim da As System.Data.OleDb.OleDbDataAdapter
 
@@ -220,7 +227,7 @@ Public Class clsDatabase
                         End If
 
                         For intColum = 1 To intColumCount Step 1
-                            If Not IsDBNull(ds.Tables(0).Rows(intCount).Item(intColum).ToString) Then
+                            If Not IsDBNull(ds.Tables(0).Rows(intCount).Item(intColum)) Then
                                 itmX.SubItems.Add(ds.Tables(0).Rows(intCount).Item(intColum).ToString)
                             Else
                                 itmX.SubItems.Add("")
@@ -259,6 +266,7 @@ Public Class clsDatabase
 
             Catch ex As Exception
                 MsgBox(ex.Message)
+                If cn IsNot Nothing Then cn.Close()
                 Return False
             End Try
 
@@ -273,9 +281,9 @@ Public Class clsDatabase
 
             objTextBox.Multiline = True
 
+            Dim cn As System.Data.OleDb.OleDbConnection = Nothing
             Try
 
-                Dim cn As System.Data.OleDb.OleDbConnection
                 Dim ds As System.Data.DataSet
                 Dim da As System.Data.OleDb.OleDbDataAdapter
 
@@ -357,6 +365,7 @@ Public Class clsDatabase
 
             Catch ex As Exception
                 MsgBox(ex.Message)
+                If cn IsNot Nothing Then cn.Close()
                 Return False
             End Try
 
@@ -376,10 +385,10 @@ Public Class clsDatabase
             cmd = New System.Data.OleDb.OleDbCommand(strQuery, cn)
             Dim dr As System.Data.OleDb.OleDbDataReader
 
-            dr = cmd.ExecuteReader()  ' Execute the command
             Dim blnStatus As Boolean = False
 
             Try
+                dr = cmd.ExecuteReader()  ' Execute the command
                 While dr.Read()
                     If dr.HasRows Then
                         ' Items are appended without clearing the list. Empty and null values are
@@ -418,10 +427,10 @@ Public Class clsDatabase
             cmd = New System.Data.OleDb.OleDbCommand(strQuery, cn)
             Dim dr As System.Data.OleDb.OleDbDataReader
 
-            dr = cmd.ExecuteReader()  ' Execute the command
             Dim blnStatus As Boolean = False
 
             Try
+                dr = cmd.ExecuteReader()  ' Execute the command
                 While dr.Read()
                     If dr.HasRows Then
                         If Valor_Dr(dr, fromField).ToString <> "" Then
@@ -483,9 +492,8 @@ Public Class clsDatabase
 
             EnumerateTables = New Collection
 
+            Dim cnJet As System.Data.OleDb.OleDbConnection = Nothing
             Try
-
-                Dim cnJet As System.Data.OleDb.OleDbConnection
 
                 cnJet = New System.Data.OleDb.OleDbConnection(m_StrConnectionString)
                 cnJet.Open()
@@ -507,6 +515,7 @@ Public Class clsDatabase
 
             Catch ex As Exception
                 MsgBox(ex.Message)
+                If cnJet IsNot Nothing Then cnJet.Close()
             End Try
 
             ' The collection always has at least one entry, so Item(1) can be read without
@@ -524,9 +533,9 @@ Public Class clsDatabase
 
             EnumerateFields = New Collection
 
+            Dim cn As System.Data.OleDb.OleDbConnection = Nothing
             Try
 
-                Dim cn As System.Data.OleDb.OleDbConnection
                 Dim da As System.Data.OleDb.OleDbDataAdapter
                 Dim dt As System.Data.DataTable
 
@@ -551,6 +560,7 @@ Public Class clsDatabase
 
             Catch ex As Exception
                 MsgBox(ex.Message)
+                If cn IsNot Nothing Then cn.Close()
             End Try
 
             If EnumerateFields.Count < 1 Then EnumerateFields.Add("")

@@ -110,7 +110,6 @@ Public Class MainForm
         If txtConnString.Text = "" Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
         Dim ndTable As Windows.Forms.TreeNode
-        Dim ndTableField As Windows.Forms.TreeNode
         trvTables.Nodes.Clear()
         ' A file that can't be opened (missing, or a wrong password) shows the engine's error and
         ' leaves the tree empty and the title as it was.
@@ -128,7 +127,7 @@ Public Class MainForm
                 For Each Tabla As String In Base.EnumerateTables
                     ndTable = trvTables.Nodes.Add(Tabla)
                     For Each Column As String In Base.EnumerateFields(IIf(Tabla.Contains(" "), "[" & Tabla & "]", Tabla))
-                        ndTableField = ndTable.Nodes.Add(Column)
+                        ndTable.Nodes.Add(Column)
                     Next
                 Next
                 Text = "Consulta Banco de dados 1.0 (Access 2003: " & txtFileAccess2003.Text & ")"
@@ -137,7 +136,7 @@ Public Class MainForm
                 For Each Tabla As String In Base.EnumerateTables
                     ndTable = trvTables.Nodes.Add(Tabla)
                     For Each Column As String In Base.EnumerateFields(IIf(Tabla.Contains(" "), "[" & Tabla & "]", Tabla))
-                        ndTableField = ndTable.Nodes.Add(Column)
+                        ndTable.Nodes.Add(Column)
                     Next
                 Next
                 Text = "Consulta Banco de dados 1.0 (Access 2007: " & txtFileAccess2007.Text & ")"

@@ -92,8 +92,7 @@ Public Class clsDatabase
             ' string or query throws to the caller instead; a bad query closes the connection first.
             oConn.Open()
             ' Create the command object
-            Dim strSQL As String = strQuery
-            Dim oCmd As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(strSQL, oConn)
+            Dim oCmd As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(strQuery, oConn)
 
             ' Create also the OleDbDataReader to store the results
             Dim objDataReader As System.Data.OleDb.OleDbDataReader
@@ -190,7 +189,7 @@ Public Class clsDatabase
                 Dim ds As System.Data.DataSet
                 Dim da As System.Data.OleDb.OleDbDataAdapter
 
-                Dim intCount, intMaxCount As Integer
+                Dim intCount As Integer
                 Dim itmX As System.Windows.Forms.ListViewItem
                 Dim intColum, intColumCount As Integer
 
@@ -288,7 +287,7 @@ Public Class clsDatabase
                 Dim da As System.Data.OleDb.OleDbDataAdapter
 
                 Dim strxSepTabs, strxString As String
-                Dim intCount, intMaxCount As Integer
+                Dim intCount As Integer
                 Dim intColum, intColumCount As Integer
 
                 cn = New System.Data.OleDb.OleDbConnection(m_StrConnectionString)

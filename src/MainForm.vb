@@ -194,11 +194,11 @@ Public Class MainForm
         Dim Tables() As String
         Dim Fields() As String
         If isName Then
-            Tables = value.Split(CChar("("))
-            Splitx = Tables(0).ToString.Trim
+            Tables = value.Split("("c)
+            Splitx = Tables(0).Trim
         Else
-            Fields = value.Split(CChar("("))
-            Splitx = Fields(1).ToString.Replace(")", "").Replace("Long Integer", "Double").Replace("Single", "Double").Replace("Currency", "Double").Replace("Currency", "Double").Replace("Text", "String")
+            Fields = value.Split("("c)
+            Splitx = Fields(1).Replace(")", "").Replace("Long Integer", "Double").Replace("Single", "Double").Replace("Currency", "Double").Replace("Text", "String")
         End If
         Return Splitx
     End Function

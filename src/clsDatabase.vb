@@ -108,8 +108,8 @@ Public Class clsDatabase
                 While objDataReader.Read()
                     If objDataReader.HasRows Then
                         ' Empty and null values are skipped. Valor_Dr is called twice per row.
-                        If Not Valor_Dr(objDataReader, fromField).ToString = "" Then
-                            Carregar_Valor.Add(Valor_Dr(objDataReader, fromField).ToString)
+                        If Not Valor_Dr(objDataReader, fromField) = "" Then
+                            Carregar_Valor.Add(Valor_Dr(objDataReader, fromField))
                         End If
                     End If
                 End While
@@ -392,8 +392,8 @@ Public Class clsDatabase
                     If dr.HasRows Then
                         ' Items are appended without clearing the list. Empty and null values are
                         ' skipped.
-                        If Valor_Dr(dr, fromField).ToString <> "" Then
-                            objListbox.Items.Add(Valor_Dr(dr, fromField).ToString)
+                        If Valor_Dr(dr, fromField) <> "" Then
+                            objListbox.Items.Add(Valor_Dr(dr, fromField))
                         End If
                     End If
                 End While
@@ -432,8 +432,8 @@ Public Class clsDatabase
                 dr = cmd.ExecuteReader()  ' Execute the command
                 While dr.Read()
                     If dr.HasRows Then
-                        If Valor_Dr(dr, fromField).ToString <> "" Then
-                            objCombobox.Items.Add(Valor_Dr(dr, fromField).ToString)
+                        If Valor_Dr(dr, fromField) <> "" Then
+                            objCombobox.Items.Add(Valor_Dr(dr, fromField))
                         End If
                     End If
                 End While

@@ -191,14 +191,14 @@ Public Class MainForm
     ''' </summary>
     Private Function Splitx(ByVal value As String, Optional ByVal isName As Boolean = True) As String
         On Error Resume Next
-        Dim Tables() As String
-        Dim Fields() As String
+        Dim NameParts() As String
+        Dim TypeParts() As String
         If isName Then
-            Tables = value.Split("("c)
-            Splitx = Tables(0).Trim
+            NameParts = value.Split("("c)
+            Splitx = NameParts(0).Trim
         Else
-            Fields = value.Split("("c)
-            Splitx = Fields(1).Replace(")", "").Replace("Long Integer", "Double").Replace("Single", "Double").Replace("Currency", "Double").Replace("Text", "String")
+            TypeParts = value.Split("("c)
+            Splitx = TypeParts(1).Replace(")", "").Replace("Long Integer", "Double").Replace("Single", "Double").Replace("Currency", "Double").Replace("Text", "String")
         End If
         Return Splitx
     End Function
@@ -223,7 +223,7 @@ Public Class MainForm
 
             Dim ndTable As Windows.Forms.TreeNode
             Dim ndTableField As Windows.Forms.TreeNode
-            Dim strReturn As String
+            Dim strField As String
             ndTable = trvTables.SelectedNode
             ' A table name with a space is bracketed, as cmdSelect does.
             Dim strTable As String = IIf(ndTable.Text.Contains(" "), "[" & ndTable.Text & "]", ndTable.Text)
@@ -231,14 +231,14 @@ Public Class MainForm
                 ' The field name is the text before " (". The > 0 test also rejects text that
                 ' starts with " (".
                 If ndTableField.Text.IndexOf(" (") > 0 Then
-                    strReturn = Microsoft.VisualBasic.Left(ndTableField.Text, ndTableField.Text.IndexOf(" ("))
+                    strField = Microsoft.VisualBasic.Left(ndTableField.Text, ndTableField.Text.IndexOf(" ("))
                 Else
-                    strReturn = ndTableField.Text
+                    strField = ndTableField.Text
                 End If
                 ' Each field is probed first, so only fields with at least one match get a result
                 ' tab.
-                If Test("Select * from " & strTable & " where " & strReturn & " like '%" & strFind & "%';") Then
-                    txtQuery.Text = "Select * from " & strTable & " where " & strReturn & " like '%" & strFind & "%';"
+                If Test("Select * from " & strTable & " where " & strField & " like '%" & strFind & "%';") Then
+                    txtQuery.Text = "Select * from " & strTable & " where " & strField & " like '%" & strFind & "%';"
                     Query()
                 End If
             Next
@@ -397,13 +397,13 @@ Public Class MainForm
             End Select
 
             ' Queries already in the recent list are not added again.
-            Dim X As Boolean = True
+            Dim blnNew As Boolean = True
             For Each Data As String In cboRecent.Items
                 If txtQuery.Text = Data Then
-                    X = False
+                    blnNew = False
                 End If
             Next
-            If X Then
+            If blnNew Then
                 Dim txtQryChange As String
                 ' Line breaks are removed so the query shows on one line in the combo box.
                 txtQryChange = txtQuery.Text.Replace(vbCr, "").Replace(vbLf, "")
